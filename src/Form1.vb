@@ -58,13 +58,13 @@ Public Class Form1
       Try
         myip = getReg("http://ip.ddns-service.example/ip/")
         LabelIP.Text = IIf(myip = "F", "无法连接DDNS服务器", myip)
-        If test = True Or My.Settings.myip <> myip And myip <> "F" Then
+        If (test = True Or My.Settings.myip <> myip) And myip <> "F" Then
           If My.Settings.DDNS_Username = "" Then
             Return "DDNS Username is empty"
           End If
-          Dim ddnsip As String = "http://dvr.ddns-service.example/ddns/?u=" & My.Settings.DDNS_Username & "&ip=" & myip
+          Dim ddnsip As String = "http://dvr.ddns-service.example/ddns/?u=" & Uri.EscapeDataString(My.Settings.DDNS_Username) & "&ip=" & myip
           If My.Settings.DDNS_Password.Length > 0 Then
-            ddnsip = "http://dvr.ddns-service.example/ddns/?u=" & My.Settings.DDNS_Username & "&ip=" & myip & "&pw=" & My.Settings.DDNS_Password
+            ddnsip = "http://dvr.ddns-service.example/ddns/?u=" & Uri.EscapeDataString(My.Settings.DDNS_Username) & "&ip=" & myip & "&pw=" & Uri.EscapeDataString(My.Settings.DDNS_Password)
           End If
           mm = getReg(ddnsip)
           If mm = "Update ok!!" Then
@@ -98,19 +98,20 @@ Public Class Form1
 
       Dim Url As String = ip
       Dim Request As System.Net.HttpWebRequest = System.Net.WebRequest.Create(Url)
-      Dim Response As System.Net.HttpWebResponse = Request.GetResponse()
-      Dim ResponseStream As IO.Stream = Response.GetResponseStream()
-      Dim Sr As New IO.StreamReader(ResponseStream, System.Text.Encoding.Default)
-      Dim Context As String = Sr.ReadToEnd() '字符串中的内容   
-      ResponseStream.Close()
-      If Context.Length = 0 Then
-        NotifyIcon1.Visible = True
-        NotifyIcon1.BalloonTipText = "DDNS SERVER DOWN"
-        NotifyIcon1.ShowBalloonTip(1000)
-        Return "F"
-      Else
-        Return Context
-      End If
+      Using Response As System.Net.HttpWebResponse = Request.GetResponse()
+        Dim ResponseStream As IO.Stream = Response.GetResponseStream()
+        Dim Sr As New IO.StreamReader(ResponseStream, System.Text.Encoding.Default)
+        Dim Context As String = Sr.ReadToEnd() '字符串中的内容   
+        ResponseStream.Close()
+        If Context.Length = 0 Then
+          NotifyIcon1.Visible = True
+          NotifyIcon1.BalloonTipText = "DDNS SERVER DOWN"
+          NotifyIcon1.ShowBalloonTip(1000)
+          Return "F"
+        Else
+          Return Context
+        End If
+      End Using
     Catch ex As Exception
       NotifyIcon1.Visible = True
       NotifyIcon1.BalloonTipText = "DDNS SERVER DOWN"
@@ -133,7 +134,7 @@ Public Class Form1
     LabelIP.Text = IIf(myip = "F", "无法连接DDNS服务器", myip)
     If RichTextBoxLog.TextLength > 200 Then RichTextBoxLog.Text = ""
     RichTextBoxLog.Text = Now & "    " & Up_DDNS() & "  (Timer)" & vbCrLf & RichTextBoxLog.Text
-    Me.Close()
+    If Me.WindowState <> FormWindowState.Minimized Then Me.Close()
   End Sub
 
   Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonClose.Click
@@ -162,12 +163,16 @@ Public Class Form1
   End Sub
 
   Private Sub CheckBoxAutoStart_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBoxAutoStart.CheckedChanged
-    If CheckBoxAutoStart.Checked Then
-      My.Computer.Registry.SetValue("HKEY_LOCAL_MACHINE\Software\Microsoft\Windows\CurrentVersion\Run", "DDNS" & AppName, AppPath & "\" & AppName)
-    Else
-      Using runKey As Microsoft.Win32.RegistryKey = My.Computer.Registry.LocalMachine.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Run", True)
-        If runKey IsNot Nothing Then runKey.DeleteValue("DDNS" & AppName, False)
-      End Using
-    End If
+    Try
+      If CheckBoxAutoStart.Checked Then
+        My.Computer.Registry.SetValue("HKEY_LOCAL_MACHINE\Software\Microsoft\Windows\CurrentVersion\Run", "DDNS" & AppName, AppPath & "\" & AppName)
+      Else
+        Using runKey As Microsoft.Win32.RegistryKey = My.Computer.Registry.LocalMachine.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Run", True)
+          If runKey IsNot Nothing Then runKey.DeleteValue("DDNS" & AppName, False)
+        End Using
+      End If
+    Catch ex As Exception
+      MsgBox(ex.Message)
+    End Try
   End Sub
 End Class

@@ -45,10 +45,10 @@ Public Class Form1Tests
   Public Sub StartButtonUpdatesTheTypedAccount()
     ShowForm()
     form.TextBoxDDNS_HostName.Text = "alice"
-    form.TextBoxDDNS_Password.Text = "secret"
+    form.TextBoxDDNS_Password.Text = "se&cret"
     form.ButtonTest.PerformClick()
     Assert.EndsWith("DDNS OK", FirstLogLine())
-    Assert.Contains("alice" & vbTab & "127.0.0.1" & vbTab & "secret", File.ReadAllLines(service.RecordFile))
+    Assert.Contains("alice" & vbTab & "127.0.0.1" & vbTab & "se&cret", File.ReadAllLines(service.RecordFile))
     Settings.Reload()
     Assert.Equal("127.0.0.1", Settings.myip)
   End Sub
@@ -76,19 +76,28 @@ Public Class Form1Tests
     Assert.Equal("DDNS NO ACTIVE", form.Up_DDNS())
   End Sub
 
+  '处理窗口消息, 直到条件不再成立或过了 10 秒
+  Private Sub WaitWhile(ByVal condition As Func(Of Boolean))
+    Dim deadline As Date = Now.AddSeconds(10)
+    Do While condition() AndAlso Now < deadline
+      Application.DoEvents()
+    Loop
+  End Sub
+
   <Fact>
   Public Sub TimerLogsAnUpdateAndClearsALongLog()
     ShowForm()
     Settings.DDNS_Username = "dave"
     form.RichTextBoxLog.Text = New String("x"c, 201)
+    form.WindowState = FormWindowState.Minimized
+    WaitWhile(Function() form.WindowState <> FormWindowState.Minimized)
+    Assert.Equal(FormWindowState.Minimized, form.WindowState) '最小化要有窗口管理器
     AddHandler form.TimerRefresh.Tick, Sub() form.TimerRefresh.Enabled = False
     form.TimerRefresh.Interval = 1
-    Dim deadline As Date = Now.AddSeconds(10)
-    Do While form.TimerRefresh.Enabled AndAlso Now < deadline
-      Application.DoEvents()
-    Loop
+    WaitWhile(Function() form.TimerRefresh.Enabled)
     Assert.EndsWith("DDNS OK  (Timer)", FirstLogLine())
     Assert.DoesNotContain("xxx", form.RichTextBoxLog.Text)
+    Assert.False(form.IsDisposed)
   End Sub
 
   <Fact>
