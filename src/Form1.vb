@@ -129,7 +129,7 @@ Public Class Form1
 
   End Sub
 
-  Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TimerRefresh.Tick
+  Private Sub TimerRefresh_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TimerRefresh.Tick
     myip = getReg("http://ip.ddns-service.example/ip/")
     LabelIP.Text = IIf(myip = "F", "无法连接DDNS服务器", myip)
     If RichTextBoxLog.TextLength > 200 Then RichTextBoxLog.Text = ""
@@ -137,7 +137,7 @@ Public Class Form1
     If Me.WindowState <> FormWindowState.Minimized Then Me.Close()
   End Sub
 
-  Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonClose.Click
+  Private Sub ButtonClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonClose.Click
     Me.WindowState = System.Windows.Forms.FormWindowState.Normal
     Dim Answer As String = InputBox("退出代码", "")
     If Answer = "123456789" Then
