@@ -40,7 +40,7 @@ Public Class Form1
     If My.Computer.Registry.GetValue("HKEY_LOCAL_MACHINE\Software\Microsoft\Windows\CurrentVersion\Run", "DDNS" & AppName, Nothing) IsNot Nothing Then '某个注册表键名称
       CheckBoxAutoStart.Checked = True
     End If
-    myip = getReg("http://ip.ddns-service.example/ip/")
+    myip = getPage("http://ip.ddns-service.example/ip/")
     LabelIP.Text = IIf(myip = "F", "无法连接DDNS服务器", myip)
     TimerRefresh.Interval = 300000 '检查间隔
     TimerRefresh.Enabled = True
@@ -56,7 +56,7 @@ Public Class Form1
     Dim mm As String
     If test = True Or My.Settings.DDNS_Active = True Then
       Try
-        myip = getReg("http://ip.ddns-service.example/ip/")
+        myip = getPage("http://ip.ddns-service.example/ip/")
         LabelIP.Text = IIf(myip = "F", "无法连接DDNS服务器", myip)
         If (test = True Or My.Settings.myip <> myip) And myip <> "F" Then
           If My.Settings.DDNS_Username = "" Then
@@ -66,7 +66,7 @@ Public Class Form1
           If My.Settings.DDNS_Password.Length > 0 Then
             ddnsip = "http://dvr.ddns-service.example/ddns/?u=" & Uri.EscapeDataString(My.Settings.DDNS_Username) & "&ip=" & myip & "&pw=" & Uri.EscapeDataString(My.Settings.DDNS_Password)
           End If
-          mm = getReg(ddnsip)
+          mm = getPage(ddnsip)
           If mm = "Update ok!!" Then
             My.Settings.myip = myip
             My.Settings.Save()
@@ -91,13 +91,12 @@ Public Class Form1
       Return "DDNS NO ACTIVE"
     End If
   End Function
-  Function getReg(ByVal ip As String) As String
+  Function getPage(ByVal url As String) As String
 
     Try
       If My.Computer.Network.IsAvailable = False Then Return "F"
 
-      Dim Url As String = ip
-      Dim Request As System.Net.HttpWebRequest = System.Net.WebRequest.Create(Url)
+      Dim Request As System.Net.HttpWebRequest = System.Net.WebRequest.Create(url)
       Using Response As System.Net.HttpWebResponse = Request.GetResponse()
         Dim ResponseStream As IO.Stream = Response.GetResponseStream()
         Dim Sr As New IO.StreamReader(ResponseStream, System.Text.Encoding.Default)
@@ -130,7 +129,7 @@ Public Class Form1
   End Sub
 
   Private Sub TimerRefresh_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TimerRefresh.Tick
-    myip = getReg("http://ip.ddns-service.example/ip/")
+    myip = getPage("http://ip.ddns-service.example/ip/")
     LabelIP.Text = IIf(myip = "F", "无法连接DDNS服务器", myip)
     If RichTextBoxLog.TextLength > 200 Then RichTextBoxLog.Text = ""
     RichTextBoxLog.Text = Now & "    " & Up_DDNS() & "  (Timer)" & vbCrLf & RichTextBoxLog.Text
