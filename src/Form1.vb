@@ -53,7 +53,7 @@ Public Class Form1
     End If
   End Sub
   Public Function Up_DDNS(Optional test As Boolean = False) As String
-    Dim mm As String
+    Dim answer As String
     If test = True Or My.Settings.DDNS_Active = True Then
       Try
         myip = getPage("http://ip.ddns-service.example/ip/")
@@ -62,12 +62,12 @@ Public Class Form1
           If My.Settings.DDNS_Username = "" Then
             Return "DDNS Username is empty"
           End If
-          Dim ddnsip As String = "http://dvr.ddns-service.example/ddns/?u=" & Uri.EscapeDataString(My.Settings.DDNS_Username) & "&ip=" & myip
+          Dim updateUrl As String = "http://dvr.ddns-service.example/ddns/?u=" & Uri.EscapeDataString(My.Settings.DDNS_Username) & "&ip=" & myip
           If My.Settings.DDNS_Password.Length > 0 Then
-            ddnsip = "http://dvr.ddns-service.example/ddns/?u=" & Uri.EscapeDataString(My.Settings.DDNS_Username) & "&ip=" & myip & "&pw=" & Uri.EscapeDataString(My.Settings.DDNS_Password)
+            updateUrl = "http://dvr.ddns-service.example/ddns/?u=" & Uri.EscapeDataString(My.Settings.DDNS_Username) & "&ip=" & myip & "&pw=" & Uri.EscapeDataString(My.Settings.DDNS_Password)
           End If
-          mm = getPage(ddnsip)
-          If mm = "Update ok!!" Then
+          answer = getPage(updateUrl)
+          If answer = "Update ok!!" Then
             My.Settings.myip = myip
             My.Settings.Save()
             Return "DDNS OK"
@@ -75,7 +75,7 @@ Public Class Form1
             NotifyIcon1.Visible = True
             NotifyIcon1.BalloonTipText = "DDNS FALSE"
             NotifyIcon1.ShowBalloonTip(1000)
-            Return mm
+            Return answer
           End If
         Else
           Return "DDNS KEEP"
@@ -100,15 +100,15 @@ Public Class Form1
       Using Response As System.Net.HttpWebResponse = Request.GetResponse()
         Dim ResponseStream As IO.Stream = Response.GetResponseStream()
         Dim Sr As New IO.StreamReader(ResponseStream, System.Text.Encoding.Default)
-        Dim Context As String = Sr.ReadToEnd() '字符串中的内容   
+        Dim Content As String = Sr.ReadToEnd() '字符串中的内容   
         ResponseStream.Close()
-        If Context.Length = 0 Then
+        If Content.Length = 0 Then
           NotifyIcon1.Visible = True
           NotifyIcon1.BalloonTipText = "DDNS SERVER DOWN"
           NotifyIcon1.ShowBalloonTip(1000)
           Return "F"
         Else
-          Return Context
+          Return Content
         End If
       End Using
     Catch ex As Exception
